@@ -741,7 +741,7 @@ Public Class Form1
     Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         PictureBox3.Image = Nothing
         ' Relative to the current directory, like the other file names used here.
-        PictureBox1.Image = Image.FromFile(System.IO.Directory.GetCurrentDirectory() + "\image2.jpg")
+        PictureBox1.Image = Image.FromFile(System.IO.Path.Combine(System.IO.Directory.GetCurrentDirectory(), "image2.jpg"))
 
 
     End Sub

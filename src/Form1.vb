@@ -523,6 +523,12 @@ Public Class Form1
 
         Next deg
         img3.Dispose()
+        img.Dispose()
+        img2.Dispose()
+        img4.Dispose()
+        img5.Dispose()
+        img6.Dispose()
+        img7.Dispose()
         gr.Dispose()
     End Sub
     Private Sub slowmove()      ' slow move
@@ -682,7 +688,7 @@ Public Class Form1
 
             If i > 8 Then
                 angle = DD3(i - 5, 2) / 360 * 6.28
-                r = CSng(300 * DD3(i - 2, 1))
+                r = CSng(300 * DD3(i - 5, 1))
                 x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
                 y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
                 gr.FillEllipse(myBrushes, x, y, 2, 2)
@@ -693,7 +699,7 @@ Public Class Form1
                 y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
                 gr.FillEllipse(myBrushes, x, y, 2, 2)
 
-                angle = CSng(DD3(i - 7, 6) / 360 * 6.28)
+                angle = CSng(DD3(i - 5, 6) / 360 * 6.28)
                 r = CSng(300 * (DD3(i - 5, 5)))
                 x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
                 y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10

@@ -378,13 +378,13 @@ Public Class Form1
         '　　－－楕円軌道の描画－－
 
         b = Math.Sqrt(Math.Pow(a, 2) - Math.Pow(a, 2) * Math.Pow(e1, 2))
-        center = CSng(350)
+        center = 350
 
         ' The focus sits a·e left of the centre, e.g. 150 px for a = 300 and e = 0.5.
-        FocusX = CInt(350 - a * e1)
-        FocusY = CInt(350)
+        FocusX = 350 - a * e1
+        FocusY = 350
 
-        asp = CSng(Math.Sqrt(1 - e1 ^ 2))
+        asp = Math.Sqrt(1 - e1 ^ 2)
 
         ' A fresh bitmap wipes the previous orbit before drawing.
         PictureBox1.Image = New Bitmap(PictureBox1.Size.Width, PictureBox1.Size.Height)
@@ -401,14 +401,14 @@ Public Class Form1
 
     Private Sub daen2()
         '　　－－楕円軌道の描画－－
-        a = CSng(300)
+        a = 300
         b = Math.Sqrt(Math.Pow(a, 2) - Math.Pow(a, 2) * Math.Pow(e1, 2))
-        center = CSng(350)
+        center = 350
 
-        FocusX = CInt(350 - a * e1)
-        FocusY = CInt(250)
+        FocusX = 350 - a * e1
+        FocusY = 250
 
-        asp = CSng(Math.Sqrt(1 - e1 ^ 2))
+        asp = Math.Sqrt(1 - e1 ^ 2)
 
         Dim g As Graphics
         g = AutoGraphics(PictureBox1)
@@ -541,8 +541,8 @@ Public Class Form1
 
     Private Sub disp21()
 
-        FocusX = CInt(350)
-        FocusY = CInt(350)
+        FocusX = 350
+        FocusY = 350
 
         PictureBox1.Image = New Bitmap(PictureBox1.Size.Width, PictureBox1.Size.Height)
         Dim g As Graphics = Graphics.FromImage(PictureBox1.Image)
@@ -551,13 +551,13 @@ Public Class Form1
         g.FillEllipse(myBrushes, FocusX, FocusY, 20, 20)
 
         For i As Integer = 1 To DMax
-            angle = CType(DD3(i, 1) / 360 * 6.28, Single)
-            r = CSng(200 * (DD3(i, 2)))
+            angle = DD3(i, 1) / 360 * 6.28
+            r = 200 * DD3(i, 2)
             x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
             y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
             g.FillEllipse(myBlackBrush, x, y, 2, 2)
-            angle = CType(DD3(i, 3) / 360 * 6.28, Single)
-            r = CSng(200 * (DD3(i, 4)))
+            angle = DD3(i, 3) / 360 * 6.28
+            r = 200 * DD3(i, 4)
             x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
             y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
             g.FillEllipse(myBlackBrush, x, y, 2, 2)
@@ -566,8 +566,8 @@ Public Class Form1
     End Sub
     Private Sub disp22()
 
-        FocusX = CInt(350)
-        FocusY = CInt(350)
+        FocusX = 350
+        FocusY = 350
 
         PictureBox3.Visible = True
         Dim bm As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
@@ -591,19 +591,19 @@ Public Class Form1
             ' falls outside them and stays on screen.
             If i > 8 Then
                 angle = DD3(i - 7, 1) / 360 * 6.28
-                r = CSng(200 * DD3(i - 7, 2))
+                r = 200 * DD3(i - 7, 2)
                 x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
                 y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
                 gr.FillEllipse(myBrushes, x, y, 2, 2)
 
-                angle = CSng(DD3(i - 7, 3) / 360 * 6.28)
-                r = CSng(200 * (DD3(i - 7, 4)))
+                angle = DD3(i - 7, 3) / 360 * 6.28
+                r = 200 * DD3(i - 7, 4)
                 x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
                 y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
                 gr.FillEllipse(myBrushes, x, y, 2, 2)
             End If
-            angle = CSng(DD3(i, 1) / 360 * 6.28)
-            r = CSng(200 * (DD3(i, 2)))
+            angle = DD3(i, 1) / 360 * 6.28
+            r = 200 * DD3(i, 2)
             x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
             y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
             ' Columns 1 and 2 (angle in degrees, distance at 200 px per unit) are drawn with
@@ -611,8 +611,8 @@ Public Class Form1
             gr.DrawImage(img3, x - 15, y - 15)
             BFx(1) = x
             BFy(1) = y
-            angle = CSng(DD3(i, 3) / 360 * 6.28)
-            r = CSng(200 * (DD3(i, 4)))
+            angle = DD3(i, 3) / 360 * 6.28
+            r = 200 * DD3(i, 4)
             x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
             y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
             gr.DrawImage(img2, x - 15, y - 15)
@@ -632,8 +632,8 @@ Public Class Form1
 
     Private Sub disp31()
 
-        FocusX = CInt(350)
-        FocusY = CInt(350)
+        FocusX = 350
+        FocusY = 350
         PictureBox1.Image = New Bitmap(PictureBox1.Size.Width, PictureBox1.Size.Height)
         Dim g As Graphics = Graphics.FromImage(PictureBox1.Image)
 
@@ -643,18 +643,18 @@ Public Class Form1
 
         ' Always plots 366 rows, whatever DMax is.
         For i As Integer = 1 To 366
-            angle = CType(DD3(i, 2) / 360 * 6.28, Single)
-            r = CSng(300 * (DD3(i, 1)))
+            angle = DD3(i, 2) / 360 * 6.28
+            r = 300 * DD3(i, 1)
             x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
             y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
             g.FillEllipse(myBlackBrush, x, y, 2, 2)
-            angle = CType(DD3(i, 4) / 360 * 6.28, Single)
-            r = CSng(300 * (DD3(i, 3)))
+            angle = DD3(i, 4) / 360 * 6.28
+            r = 300 * DD3(i, 3)
             x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
             y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
             g.FillEllipse(myBlackBrush, x, y, 2, 2)
-            angle = CType(DD3(i, 6) / 360 * 6.28, Single)
-            r = CSng(300 * (DD3(i, 5)))
+            angle = DD3(i, 6) / 360 * 6.28
+            r = 300 * DD3(i, 5)
             x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
             y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
             g.FillEllipse(myBlackBrush, x, y, 2, 2)
@@ -663,8 +663,8 @@ Public Class Form1
     End Sub
     Private Sub disp32()
 
-        FocusX = CInt(350)
-        FocusY = CInt(350)
+        FocusX = 350
+        FocusY = 350
 
         PictureBox3.Visible = True
         Dim bm As Bitmap = New Bitmap(PictureBox3.Width, PictureBox3.Height)
@@ -688,19 +688,19 @@ Public Class Form1
 
             If i > 8 Then
                 angle = DD3(i - 5, 2) / 360 * 6.28
-                r = CSng(300 * DD3(i - 5, 1))
+                r = 300 * DD3(i - 5, 1)
                 x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
                 y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
                 gr.FillEllipse(myBrushes, x, y, 2, 2)
 
-                angle = CSng(DD3(i - 5, 4) / 360 * 6.28)
-                r = CSng(300 * (DD3(i - 5, 3)))
+                angle = DD3(i - 5, 4) / 360 * 6.28
+                r = 300 * DD3(i - 5, 3)
                 x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
                 y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
                 gr.FillEllipse(myBrushes, x, y, 2, 2)
 
-                angle = CSng(DD3(i - 5, 6) / 360 * 6.28)
-                r = CSng(300 * (DD3(i - 5, 5)))
+                angle = DD3(i - 5, 6) / 360 * 6.28
+                r = 300 * DD3(i - 5, 5)
                 x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
                 y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
                 gr.FillEllipse(myBrushes, x, y, 2, 2)
@@ -708,24 +708,24 @@ Public Class Form1
             End If
             ' Here each pair is distance then angle, the reverse of disp22, scaled at 300 px per
             ' unit.
-            angle = CSng(DD3(i, 2) / 360 * 6.28)
-            r = CSng(300 * (DD3(i, 1)))
+            angle = DD3(i, 2) / 360 * 6.28
+            r = 300 * DD3(i, 1)
             x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
             y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
             gr.DrawImage(img, x - 15, y - 15)
             BFx(1) = x
             BFy(1) = y
 
-            angle = CSng(DD3(i, 4) / 360 * 6.28)
-            r = CSng(300 * (DD3(i, 3)))
+            angle = DD3(i, 4) / 360 * 6.28
+            r = 300 * DD3(i, 3)
             x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
             y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
             gr.DrawImage(img2, x - 15, y - 15)
             BFx(2) = x
             BFy(2) = y
 
-            angle = CSng(DD3(i, 6) / 360 * 6.28)
-            r = CSng(300 * (DD3(i, 5)))
+            angle = DD3(i, 6) / 360 * 6.28
+            r = 300 * DD3(i, 5)
             x = Int((FocusX - r * Math.Cos(angle)) * 10) / 10
             y = Int((FocusY + r * Math.Sin(angle)) * 10) / 10
             gr.DrawImage(img3, x - 15, y - 15)

@@ -301,7 +301,7 @@ Public Class Form1
 
     Private Sub far()
         '計算
-        Const delta As Double = 0.008722222222222223
+        Const delta As Double = 0.5 / 360 * 6.28
         ' An angle of 3.14 puts the body at aphelion, r = a(1+e). With a = 300 and e = 0.206, r =
         ' 361.8.
         angle = 180 / 180 * 3.14
@@ -314,7 +314,7 @@ Public Class Form1
 
     Private Sub Near()
         '計算
-        Const delta As Double = 0.008722222222222223
+        Const delta As Double = 0.5 / 360 * 6.28
         ' An angle of 6.28 puts the body at perihelion, r = a(1−e). With a = 300 and e = 0.206, r
         ' = 238.2.
         angle = 360 / 180 * 3.14
@@ -325,7 +325,7 @@ Public Class Form1
 
     Private Sub taten(ByVal kakudo)
         '計算
-        Const delta As Double = 0.008722222222222223
+        Const delta As Double = 0.5 / 360 * 6.28
         ' Degrees are turned into radians using 6.28 for a full turn, matching keisan so that both
         ' index the same positions.
         angle = kakudo / 360 * 6.28
@@ -381,7 +381,7 @@ Public Class Form1
         center = 350
 
         ' The focus sits a·e left of the centre, e.g. 150 px for a = 300 and e = 0.5.
-        FocusX = 350 - a * e1
+        FocusX = center - a * e1
         FocusY = 350
 
         asp = Math.Sqrt(1 - e1 ^ 2)
@@ -405,7 +405,7 @@ Public Class Form1
         b = Math.Sqrt(Math.Pow(a, 2) - Math.Pow(a, 2) * Math.Pow(e1, 2))
         center = 350
 
-        FocusX = 350 - a * e1
+        FocusX = center - a * e1
         FocusY = 250
 
         asp = Math.Sqrt(1 - e1 ^ 2)
